@@ -61,6 +61,60 @@ Partial Public Class Form1
         End Try
     End Sub
 
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            AddSysMenu()
+        Catch ex As Exception
+
+        End Try
+        Try
+            dicShutterTable = CreateObject("Scripting.Dictionary")
+            dicWBTable = CreateObject("Scripting.Dictionary")
+            test()
+            WB_Values()
+        Catch ex As Exception
+
+        End Try
+        GetDevice()
+        Try
+            DeviceManager1.RegisterEvent("{4C8F4EF5-E14F-11D2-B326-00C04F68CE61}", "*")
+        Catch ex As Exception
+
+        End Try
+        fnExposureISOChange()
+        'reads back what Form1_FormClosing saved
+        Try
+            Dim sr As New StreamReader(Application.StartupPath + "\Config\Config.txt")
+            Select Case sr.ReadLine()
+                Case "1"
+                    RadioButton1.Checked = True
+                Case "2"
+                    RadioButton2.Checked = True
+                Case "3"
+                    RadioButton3.Checked = True
+            End Select
+            sr.Close()
+        Catch ex As Exception
+
+        End Try
+        Try
+            Dim sr4 As New StreamReader(Application.StartupPath + "\Config\FTP.txt")
+            txtftp.Text = sr4.ReadLine()
+            txtuser.Text = sr4.ReadLine()
+            txtpass.Text = sr4.ReadLine()
+            sr4.Close()
+        Catch ex As Exception
+
+        End Try
+        Try
+            Dim sr5 As New StreamReader(Application.StartupPath + "\Config\begining.txt")
+            begin = Convert.ToInt32(sr5.ReadLine())
+            sr5.Close()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'when closing the form the program saves the capture option, user, password, ftp adress
         'and the numbers of the picture in variable begin
@@ -284,7 +338,7 @@ Partial Public Class Form1
     Private Sub Button5_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.MouseEnter
         Try
             ' A missing image file is ignored and the button keeps its current picture.
-            Button5.BackgroundImage = Image.FromFile(Application.StartupPath + "\poze\close-over.png")
+            Button5.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "close-over.png"))
         Catch ex As Exception
 
         End Try
@@ -292,7 +346,7 @@ Partial Public Class Form1
 
     Private Sub Button5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.MouseLeave
         Try
-            Button5.BackgroundImage = Image.FromFile(Application.StartupPath + "\poze\close.png")
+            Button5.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "close.png"))
         Catch ex As Exception
 
         End Try
@@ -301,7 +355,7 @@ Partial Public Class Form1
 
     Private Sub Button7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.MouseEnter
         Try
-            Button7.BackgroundImage = Image.FromFile(Application.StartupPath + "\poze\minimize-over.png")
+            Button7.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "minimize-over.png"))
         Catch ex As Exception
 
         End Try
@@ -311,7 +365,7 @@ Partial Public Class Form1
 
     Private Sub Button7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.MouseLeave
         Try
-            Button7.BackgroundImage = Image.FromFile(Application.StartupPath + "\poze\minimize.png")
+            Button7.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "minimize.png"))
         Catch ex As Exception
 
         End Try
