@@ -1,0 +1,3 @@
+Public Class Full_screen_form
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Portable
+
+End Class
