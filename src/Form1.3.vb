@@ -58,7 +58,7 @@ Partial Public Class Form1
                         ' "IMG" and IMG0.jpg and IMG1.jpg present, the picture is saved as
                         ' IMG2.jpg.
                         Do While searching
-                            file = SavePath & "\" & prefix & nr_poze_same_name.ToString & ".jpg"
+                            file = IO.Path.Combine(SavePath, prefix & nr_poze_same_name.ToString & ".jpg")
                             If Not System.IO.File.Exists(file) Then
                                 SavedFilePath = file
                                 imagefile.SaveFile(file)
@@ -140,7 +140,7 @@ Partial Public Class Form1
                         Dim searching As Boolean = True
 
                         Do While searching
-                            file = SavePath & "\" & prefix & nr_poze_same_name.ToString & ".jpg"
+                            file = IO.Path.Combine(SavePath, prefix & nr_poze_same_name.ToString & ".jpg")
                             If Not System.IO.File.Exists(file) Then
                                 SavedFilePath = file
                                 imagefile.SaveFile(file)

@@ -84,7 +84,7 @@ Partial Public Class Form1
                                         Dim full_path As String
                                         ' For example, folder "D:\Pics", prefix "Cam" and number 2
                                         ' give "D:\Pics\Cam2.jpg".
-                                        full_path = set_path & Chr(92) & cam_list & image_number.ToString & ".jpg"
+                                        full_path = IO.Path.Combine(set_path, cam_list & image_number.ToString & ".jpg")
 
                                         If File.Exists(full_path) = False Then
 
@@ -122,11 +122,11 @@ Partial Public Class Form1
 
     Private Sub btnGrab_Enter(sender As Object, e As System.EventArgs) Handles btnGrab.MouseEnter
         ' The image is reloaded from disk on every hover.
-        btnGrab.BackgroundImage = Bitmap.FromFile(Application.StartupPath & Chr(92) & "poze" & Chr(92) & "Take_picture_on.png")
+        btnGrab.BackgroundImage = Bitmap.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_on.png"))
     End Sub
 
     Private Sub btnGrab_Leave(sender As Object, e As System.EventArgs) Handles btnGrab.MouseLeave
-        btnGrab.BackgroundImage = Bitmap.FromFile(Application.StartupPath & Chr(92) & "poze" & Chr(92) & "Take_picture_off.png")
+        btnGrab.BackgroundImage = Bitmap.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_off.png"))
     End Sub
 
     Private Sub button6_Enter(sender As Object, e As System.EventArgs) Handles Button6.MouseEnter

@@ -10,7 +10,7 @@ Public Class Paths_config
         Try
             Dim appic As Icon = New Icon(Application.StartupPath & "\poze\favicon.ico")
             Me.Icon = appic
-            Button1.BackgroundImage = Image.FromFile(Application.StartupPath & "\poze\Take_picture_off.png")
+            Button1.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_off.png"))
         Catch ex As Exception
         End Try
         Try
@@ -80,11 +80,11 @@ Public Class Paths_config
     End Sub
 
     Private Sub Button1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.MouseEnter
-        Button1.BackgroundImage = Image.FromFile(Application.StartupPath & "\poze\Take_picture_on.png")
+        Button1.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_on.png"))
 
     End Sub
 
     Private Sub Button1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.MouseLeave
-        Button1.BackgroundImage = Image.FromFile(Application.StartupPath & "\poze\Take_picture_off.png")
+        Button1.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_off.png"))
     End Sub
 End Class
