@@ -218,9 +218,9 @@ Partial Public Class Form1
                             Full_screen_form.DataGridView1.Rows.Item(9).Cells(0).Value = "Metering Mode"
                             Full_screen_form.DataGridView1.Rows.Item(9).Cells(1).Value = inf.MeteringMode
                             Full_screen_form.DataGridView1.Rows.Item(10).Cells(0).Value = "F Number"
-                            Full_screen_form.DataGridView1.Rows.Item(10).Cells(1).Value = pt_zecimale(Convert.ToString(inf.FNumber))
+                            Full_screen_form.DataGridView1.Rows.Item(10).Cells(1).Value = pt_zecimale(inf.FNumber.ToString)
                             Full_screen_form.DataGridView1.Rows.Item(11).Cells(0).Value = "Focal length"
-                            Full_screen_form.DataGridView1.Rows.Item(11).Cells(1).Value = pt_zecimale(Convert.ToString(inf.FocalLength))
+                            Full_screen_form.DataGridView1.Rows.Item(11).Cells(1).Value = pt_zecimale(inf.FocalLength.ToString)
                             ' This has its own Try, so a failed ISO read shows "Hi Boost Mode" and
                             ' the rows after it are still filled.
                             Try
@@ -230,7 +230,7 @@ Partial Public Class Form1
                                 Full_screen_form.DataGridView1.Rows.Item(12).Cells(1).Value = "Hi Boost Mode"
                             End Try
                             Full_screen_form.DataGridView1.Rows.Item(13).Cells(0).Value = "Exposure time"
-                            Full_screen_form.DataGridView1.Rows.Item(13).Cells(1).Value = pt_shutter_speed(Convert.ToString(inf.ExposureTime))
+                            Full_screen_form.DataGridView1.Rows.Item(13).Cells(1).Value = pt_shutter_speed(inf.ExposureTime.ToString)
                             Full_screen_form.DataGridView1.Rows.Item(14).Cells(0).Value = "Flash"
                             ' Any nonzero flash value is treated as fired.
                             Select Case inf.FlashModes
