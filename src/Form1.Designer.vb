@@ -136,7 +136,7 @@ Partial Class Form1
         Me.Button7.Size = New System.Drawing.Size(20, 20)
         Me.Button7.ForeColor = System.Drawing.Color.White
         Me.Button7.TabIndex = 4
-        Me.Button7.Text = "_"
+        Me.Button7.Text = "-"
         Me.Button7.UseVisualStyleBackColor = True
         '
         'picCap
@@ -415,7 +415,6 @@ Partial Class Form1
         '
         Me.DataGridView1.AllowUserToAddRows = False
         Me.DataGridView1.AllowUserToDeleteRows = False
-        Me.DataGridView1.ColumnHeadersVisible = False
         Me.DataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2})
         Me.DataGridView1.Location = New System.Drawing.Point(670, 360)
         Me.DataGridView1.Name = "DataGridView1"
@@ -423,7 +422,7 @@ Partial Class Form1
         Me.DataGridView1.RowHeadersVisible = False
         Me.DataGridView1.RowTemplate.Height = 18
         Me.DataGridView1.Rows.Add(13)
-        Me.DataGridView1.Size = New System.Drawing.Size(298, 238)
+        Me.DataGridView1.Size = New System.Drawing.Size(298, 262)
         Me.DataGridView1.TabIndex = 34
         '
         'Column1
@@ -441,7 +440,7 @@ Partial Class Form1
         'Button9
         '
         Me.Button9.ForeColor = System.Drawing.Color.White
-        Me.Button9.Location = New System.Drawing.Point(12, 575)
+        Me.Button9.Location = New System.Drawing.Point(12, 599)
         Me.Button9.Name = "Button9"
         Me.Button9.Size = New System.Drawing.Size(75, 23)
         Me.Button9.TabIndex = 35
@@ -508,7 +507,7 @@ Partial Class Form1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Black
-        Me.ClientSize = New System.Drawing.Size(980, 610)
+        Me.ClientSize = New System.Drawing.Size(980, 634)
         Me.Controls.Add(Me.DeviceManager1)
         Me.Controls.Add(Me.Button9)
         Me.Controls.Add(Me.DataGridView1)
