@@ -81,7 +81,7 @@ Public Module Helpers
         Loop
     End Sub
 
-    ' Raises a control's MouseEnter or MouseLeave, Enter or Leave, as the mouse or focus would.
+    ' Raises a control's Click, MouseEnter, MouseLeave, Enter or Leave, as the mouse or focus would.
     Public Sub Raise(ByVal control As Control, ByVal eventName As String)
         GetType(Control).GetMethod("On" & eventName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
     End Sub

@@ -90,11 +90,11 @@ Public Class RuleTests
             f.RadioButton2.Checked = True
             Assert.True(f.txtftp.Enabled And f.txtuser.Enabled And f.txtpass.Enabled)
             For Each field As TextBox In {f.txtftp, f.txtuser, f.txtpass}
-                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(field, {EventArgs.Empty})
+                Raise(field, "Click")
                 Assert.Equal("", field.Text)
             Next
             f.txtftp.Text = "127.0.0.1"
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.txtftp, {EventArgs.Empty})
+            Raise(f.txtftp, "Click")
             Assert.Equal("127.0.0.1", f.txtftp.Text)
             f.RadioButton1.Checked = True
             Assert.False(f.txtftp.Enabled)
