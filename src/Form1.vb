@@ -101,7 +101,7 @@ Partial Public Class Form1
             Dim sr4 As New StreamReader(Application.StartupPath + "\Config\FTP.txt")
             txtftp.Text = sr4.ReadLine()
             txtuser.Text = sr4.ReadLine()
-            txtpass.Text = sr4.ReadLine()
+            txtpass.Text = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(sr4.ReadLine()), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
             sr4.Close()
         Catch ex As Exception
 
@@ -138,11 +138,12 @@ Partial Public Class Form1
 
         End Try
         Try
-            ' The line order is address, user, password.
+            ' The line order is address, user, password; the password is encrypted for the
+            ' current user (DPAPI) and written as Base64.
             Dim sw4 As New StreamWriter(Application.StartupPath + "\Config\FTP.txt")
             sw4.WriteLine(txtftp.Text)
             sw4.WriteLine(txtuser.Text)
-            sw4.WriteLine(txtpass.Text)
+            sw4.WriteLine(Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(txtpass.Text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
             sw4.Close()
         Catch ex As Exception
 

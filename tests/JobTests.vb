@@ -263,6 +263,7 @@ Public Class JobTests
         Assert.True(f.IsDisposed)
         Assert.Equal({"2"}, File.ReadAllLines(Path.Combine(ConfigDir, "Config.txt")))
         Assert.Equal({"1"}, File.ReadAllLines(Path.Combine(ConfigDir, "begining.txt")))
+        Assert.DoesNotContain("secret", File.ReadAllText(Path.Combine(ConfigDir, "FTP.txt")))
 
         Using again As Form1 = ShowForm1()
             Assert.True(again.RadioButton2.Checked)
