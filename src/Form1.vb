@@ -264,9 +264,12 @@ Partial Public Class Form1
                 End If
             End If
         Catch ex As Exception
+            ' The series ends before the message, whose wait would let further ticks run.
+            Timer1.Stop()
+            variabila = 0
+            tick = 0
             MessageBox.Show("Problem Taking Picture. Please make sure that the camera is plugged in and is not in use by another application. " & vbCrLf & "Extra Info:" & ex.Message, "Problem Grabbing Picture", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, "Nikontrol 3k")
 
-            Timer1.Stop()
             If Not elapse_sec.TabIndex = 0 Then
                 If NumericUpDown1.Value > 1 And Convert.ToInt32(elapse_sec.Text) > 0 Then
                     Button3.Enabled = True
@@ -294,6 +297,7 @@ Partial Public Class Form1
         Try
             variabila = 0
             Timer1.Stop()
+            tick = 0
             NumericUpDown1.Value = 0
             elapse_sec.Text = 0
             If Not elapse_sec.TabIndex = 0 Then

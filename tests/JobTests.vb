@@ -133,13 +133,21 @@ Public Class JobTests
             Assert.True(f.Button3.Enabled)
 
             f.Button3.PerformClick()
+            Wait(1500)
             Dim messages As List(Of String) = Answering(Sub() f.Button4.PerformClick())
             Assert.Equal({"Time elapse stopped!"}, messages)
             Wait(1500)
-            Assert.Equal(3, Card(camera).Length)
+            Assert.Equal(4, Card(camera).Length)
             Assert.Equal("0", f.elapse_sec.Text)
             Assert.Equal(0D, f.NumericUpDown1.Value)
             Assert.False(f.Button3.Enabled)
+
+            ' A series after a stop counts from its start again.
+            f.elapse_sec.Text = "1"
+            f.NumericUpDown1.Value = 2
+            f.Button3.PerformClick()
+            Wait(3600)
+            Assert.Equal(6, Card(camera).Length)
         End Using
     End Sub
 

@@ -56,10 +56,23 @@ Public Class RuleTests
     <Fact>
     Public Sub ACameraErrorOnAShotIsReportedAndTheButtonComesBack()
         Dim camera As String = NewCamera()
+        Dim scene As String = Path.Combine(camera, "scene.jpg")
+        SetPaths(NewFolder(), "IMG", NewFolder())
         Using f As Form1 = ShowForm1()
-            File.Delete(Path.Combine(camera, "scene.jpg"))
+            File.Move(scene, scene & ".off")
             Dim messages As List(Of String) = Answering(Sub() f.btnGrab.PerformClick())
             Assert.StartsWith("Problem Taking Picture.", messages.Single())
+            Assert.True(f.btnGrab.Enabled)
+
+            ' A series whose shot fails ends, and the next shot is saved again.
+            f.elapse_sec.Text = "1"
+            f.NumericUpDown1.Value = 2
+            f.Button3.PerformClick()
+            messages = Answering(Sub() Wait(1500))
+            Assert.StartsWith("Problem Taking Picture.", messages.Single())
+            File.Move(scene & ".off", scene)
+            f.btnGrab.PerformClick()
+            Assert.Equal("IMG0.jpg", f.lblImageName.Text)
             Assert.True(f.btnGrab.Enabled)
         End Using
     End Sub
