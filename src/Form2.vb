@@ -14,13 +14,12 @@ Public Class Form2
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Try
             ' Settings made after ShowDialog apply only from the next time the dialog opens.
-            OpenFileDialog1.ShowDialog()
+            Dim answer As DialogResult = OpenFileDialog1.ShowDialog()
             OpenFileDialog1.InitialDirectory = ("C:\")
             OpenFileDialog1.Multiselect = False
 
-            ' The text box takes whatever FileName holds, even after Cancel; initially that is the
-            ' designer value "OpenFileDialog1".
-            TextBox4.Text = OpenFileDialog1.FileName
+            ' Cancel leaves the text box as it was.
+            If answer = DialogResult.OK Then TextBox4.Text = OpenFileDialog1.FileName
         Catch ex As Exception
         End Try
     End Sub

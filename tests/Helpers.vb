@@ -48,8 +48,8 @@ Public Module Helpers
         Return f
     End Function
 
-    ' Runs action while a timer answers each message box that opens (Yes to a question) and
-    ' returns their texts.
+    ' Runs action while a timer answers each message box that opens (Yes to a question), cancels
+    ' any other dialog, and returns the message boxes' texts.
     Public Function Answering(ByVal action As Action) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New Timer With {.Interval = 50}
@@ -59,6 +59,8 @@ Public Module Helpers
                     If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
                         texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
                         box.DialogResult = DialogResult.Yes
+                    ElseIf box.Modal Then
+                        box.DialogResult = DialogResult.Cancel
                     End If
                 Next
             End Sub

@@ -194,6 +194,8 @@ Public Class JobTests
             Try
                 f.ReportABugToolStripMenuItem.PerformClick()
                 Dim report As Form2 = Nikon_controller.My.MyProject.Forms.Form2
+                Answering(Sub() report.Button1.PerformClick())
+                Assert.Equal("", report.TextBox4.Text)
                 Dim messages As List(Of String) = Answering(Sub() report.SendMail("user@example.org", "bugs@example.org", "", "Bug", "It froze", attachment, "127.0.0.1"))
                 Assert.Equal({"E-mail sent"}, messages)
                 Wait(500)
