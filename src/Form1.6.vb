@@ -95,8 +95,10 @@ Partial Public Class Form1
 
                                             Try
                                                 ' Image.FromFile keeps the file open while the image
-                                                ' is displayed.
+                                                ' is displayed, so the previous one is released.
+                                                Dim shown As Image = picCap.BackgroundImage
                                                 picCap.BackgroundImage = Image.FromFile(full_path)
+                                                If shown IsNot Nothing Then shown.Dispose()
                                             Catch ex As Exception
                                             End Try
 

@@ -465,6 +465,7 @@ Partial Public Class Form1
                     g.DrawLine(pen1, qw, qy, qw1, qy1)
                     c = c + 1
                 End While
+                pen1.Dispose()
             Catch ex As Exception
 
             End Try
