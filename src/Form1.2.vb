@@ -139,8 +139,8 @@ Partial Public Class Form1
                 DataGridView1.Rows(10).Cells(0).Value = "Exposure time"
                 DataGridView1.Rows(10).Cells(1).Value = pt_shutter_speed(Info.ExposureTime.ToString)
                 DataGridView1.Rows(11).Cells(0).Value = "Flash"
-                ' Any nonzero flash value counts as fired.
-                If CInt(Info.FlashModes) <> 0 Then
+                ' Bit 0 of the flash value tells whether it fired; the other bits hold its mode.
+                If (CInt(Info.FlashModes) And 1) <> 0 Then
                     DataGridView1.Rows(11).Cells(1).Value = "Flash fired"
                 Else
                     DataGridView1.Rows(11).Cells(1).Value = "Flash did not fired"
@@ -149,8 +149,8 @@ Partial Public Class Form1
 
 
                 ' The text is converted to a number for each comparison. Text that is not numeric
-                ' throws, and the outer Catch ends the method. Codes not listed here leave row 12
-                ' holding the previous photo's value.
+                ' throws, and the outer Catch ends the method. Codes not listed here are shown as
+                ' their number.
                 If Info.LightSource.ToString = 0 Then
                     DataGridView1.Rows(12).Cells(1).Value = "Unknown"
                 ElseIf Info.LightSource.ToString = 1 Then
@@ -175,6 +175,8 @@ Partial Public Class Form1
                     DataGridView1.Rows(12).Cells(1).Value = "D75"
                 ElseIf Info.LightSource.ToString = 255 Then
                     DataGridView1.Rows(12).Cells(1).Value = "Other"
+                Else
+                    DataGridView1.Rows(12).Cells(1).Value = Info.LightSource
                 End If
             End If
         Catch ex As Exception

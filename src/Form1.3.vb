@@ -40,8 +40,8 @@ Partial Public Class Form1
                         wiadialog = New WIA.CommonDialogClass
                         nr_poze = SelectedDevice.Items.Count
                         ' WIA item collections are 1-based, so index Count is the last item, taken
-                        ' as the newest shot. With no items this throws and the shot is skipped
-                        ' silently.
+                        ' as the newest shot. With no items this throws and the Catch below says
+                        ' so.
                         item = SelectedDevice.Items(nr_poze)
                         imagefile = wiadialog.ShowTransfer(item)
                         formatID = imagefile.FormatID
@@ -78,7 +78,7 @@ Partial Public Class Form1
                         Exif(file)
 
                     Catch ex As Exception
-
+                        MsgBox("Warning! The picture could not be saved or shown. " & ex.Message, MsgBoxStyle.Exclamation, "Nikontrol 3k")
                     End Try
                     ' This is re-enabled even when the transfer above failed.
                     btnGrab.Enabled = True
@@ -184,7 +184,7 @@ Partial Public Class Form1
                         Loop
 
                     Catch ex As Exception
-
+                        MsgBox("Warning! The picture could not be saved or shown. " & ex.Message, MsgBoxStyle.Exclamation, "Nikontrol 3k")
                     End Try
                 End If
                 btnGrab.Enabled = True
@@ -232,8 +232,8 @@ Partial Public Class Form1
                             Full_screen_form.DataGridView1.Rows.Item(13).Cells(0).Value = "Exposure time"
                             Full_screen_form.DataGridView1.Rows.Item(13).Cells(1).Value = pt_shutter_speed(inf.ExposureTime.ToString)
                             Full_screen_form.DataGridView1.Rows.Item(14).Cells(0).Value = "Flash"
-                            ' Any nonzero flash value is treated as fired.
-                            Select Case inf.FlashModes
+                            ' Bit 0 of the flash value tells whether it fired.
+                            Select Case inf.FlashModes And 1
                                 Case 0
                                     Full_screen_form.DataGridView1.Rows.Item(14).Cells(1).Value = "Flash did not fired"
                                 Case Else
@@ -244,7 +244,7 @@ Partial Public Class Form1
                             Full_screen_form.DataGridView1.Rows.Item(15).Cells(0).Value = "Light source"
 
                             ' The light source is compared as text against numeric cases. A value
-                            ' not listed leaves whatever the previous picture put in this cell.
+                            ' not listed is shown as its number.
                             Select Case Convert.ToString(inf.LightSource)
                                 Case 0
                                     Full_screen_form.DataGridView1.Rows.Item(15).Cells(1).Value = "Unknown"
@@ -270,6 +270,8 @@ Partial Public Class Form1
                                     Full_screen_form.DataGridView1.Rows.Item(15).Cells(1).Value = "D75"
                                 Case 255
                                     Full_screen_form.DataGridView1.Rows.Item(15).Cells(1).Value = "Other"
+                                Case Else
+                                    Full_screen_form.DataGridView1.Rows.Item(15).Cells(1).Value = inf.LightSource
                             End Select
                         End If
                     Catch ex As Exception

@@ -27,7 +27,7 @@ Partial Public Class Form1
             Dim ExpIndex, ExpTime, FNumber, ExpCompensation, WhiteBalance, ImgFormat, ExpMeteringMode, FlashMode, ExpMode, FocusMode
 
             ' All ten reads run before any list is filled, so if one of these properties cannot be
-            ' read, the outer Catch skips the rest of the method.
+            ' read, the outer Catch reports it and skips the rest of the method.
             ExpIndex = objDevice.Properties("Exposure Index").value
             ExpTime = objDevice.Properties("Exposure Time").value
             FNumber = objDevice.Properties("F Number").value / 100
@@ -189,7 +189,8 @@ Partial Public Class Form1
 
 
         Catch ex As System.Exception
-
+            ' Without a device GetDevice has already said "No WIA Devices Found!".
+            If objDevice IsNot Nothing Then MsgBox("Unable to read the camera's settings. " & ex.Message, MsgBoxStyle.Exclamation, "Nikontrol 3k")
         End Try
 
     End Sub

@@ -118,6 +118,7 @@ Partial Public Class Form1
                     MsgBox("Warning! Download could not be completed.", MsgBoxStyle.Exclamation, "Nikontrol 3k")
                 End Try
             Catch ex As Exception
+                MsgBox("Warning! Download could not be completed. Please set the paths first.", MsgBoxStyle.Exclamation, "Nikontrol 3k")
             End Try
         End If
     End Sub

@@ -77,8 +77,8 @@ Public Class Form2
             TextBox4.Text = Nothing
 
         Catch ex As Exception
-            ' Every failure shows this message, whatever its cause.
-            Dim err_send As String = "The e-mail address you inserted is not valid"
+            ' Every failure shows this message with its cause.
+            Dim err_send As String = "The e-mail could not be sent: " & ex.Message
             MsgBox(err_send)
             ProgressBar1.Visible = False
         End Try

@@ -72,9 +72,9 @@ Public Class Paths_config
 
             sr.Close()
         Catch ex As Exception
-
+            MsgBox("Warning! The paths could not be saved. " & ex.Message, MsgBoxStyle.Exclamation, "Nikontrol 3k")
         End Try
-        ' The window closes even when writing failed.
+        ' The window closes even when writing failed, after saying so.
         Me.Close()
 
     End Sub

@@ -18,6 +18,12 @@ Public Class JobTests
             Assert.Equal({"3.5", "4", "5.6", "8", "11"}, f.DomainUpDown2.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             Assert.Equal({"Auto", "Direct Sunlight", "Fluorescent", "Incandescent", "Flash", "Cloudy"}, f.DomainUpDown4.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         End Using
+        Dim settings As String = Path.Combine(Environment.GetEnvironmentVariable("WIA_CAMERA"), "camera.txt")
+        File.WriteAllLines(settings, File.ReadAllLines(settings).Where(Function(l) Not l.StartsWith("Focus Mode=")))
+        Dim f2 As Form1 = Nothing
+        Dim messages As List(Of String) = Answering(Sub() f2 = ShowForm1())
+        f2.Dispose()
+        Assert.Equal({"Unable to read the camera's settings. The camera has no property Focus Mode"}, messages)
     End Sub
 
     <Fact>
@@ -34,7 +40,11 @@ Public Class JobTests
             Assert.NotNull(f.picCap.Image)
             Assert.True(f.btnGrab.Enabled)
             Dim grid As String() = Enumerable.Range(0, 13).Select(Function(i) Convert.ToString(f.DataGridView1.Rows(i).Cells(1).Value)).ToArray()
-            Assert.Equal({"300 x 300", "2", "1", "Folder Camera Works", "FC-1", "2", "5", "5.6", "18.5", "200", "1/250", "Flash fired", "Daylight"}, grid)
+            Assert.Equal({"300 x 300", "2", "1", "Folder Camera Works", "FC-1", "2", "5", "5.6", "18.5", "200", "1/250", "Flash did not fired", "Daylight"}, grid)
+
+            SetPaths(Path.Combine(pictures, "missing"), "IMG", NewFolder())
+            Assert.StartsWith("Warning! The picture could not be saved or shown.", Answering(Sub() f.btnGrab.PerformClick()).Single())
+            Assert.True(f.btnGrab.Enabled)
         End Using
     End Sub
 
@@ -75,6 +85,10 @@ Public Class JobTests
                 Assert.StartsWith("Unable to upload picture to FTP!", messages.Single())
                 Assert.True(File.Exists(Path.Combine(pictures, "IMG1.jpg")))
                 Assert.False(File.Exists(Path.Combine(ftpRoot, "IMG1.jpg")))
+
+                SetPaths(Path.Combine(pictures, "missing"), "IMG", NewFolder())
+                messages = Answering(Sub() f.btnGrab.PerformClick())
+                Assert.StartsWith("Warning! The picture could not be saved or shown.", messages.Single())
             Finally
                 server.Kill()
             End Try
@@ -95,6 +109,7 @@ Public Class JobTests
                 Assert.Equal("File info", full.DataGridView1.Rows(1).Cells(0).Value)
                 Assert.Equal(5.6, full.DataGridView1.Rows(10).Cells(1).Value)
                 Assert.Equal("1/250", full.DataGridView1.Rows(13).Cells(1).Value)
+                Assert.Equal("Flash did not fired", full.DataGridView1.Rows(14).Cells(1).Value)
                 Assert.Equal("Daylight", full.DataGridView1.Rows(15).Cells(1).Value)
             Finally
                 full.Close()
@@ -206,7 +221,7 @@ Public Class JobTests
                 Assert.Contains("It froze", mail)
 
                 messages = Answering(Sub() report.SendMail("user@example.org", "bugs@example.org", "", "Bug", "It froze", attachment & ".missing", "127.0.0.1"))
-                Assert.Equal({"The e-mail address you inserted is not valid"}, messages)
+                Assert.StartsWith("The e-mail could not be sent: ", messages.Single())
                 report.Close()
             Finally
                 If Not server.HasExited Then server.Kill()
