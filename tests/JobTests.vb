@@ -9,7 +9,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub StartShowsTheCameraAndItsSettings()
-        NewCamera()
+        Dim camera As String = NewCamera()
         Using f As Form1 = ShowForm1()
             Assert.Equal("Folder Camera Works", f.lblMfg.Text)
             Assert.Equal("FC-1 stand-in camera", f.lblName.Text)
@@ -18,7 +18,7 @@ Public Class JobTests
             Assert.Equal({"3.5", "4", "5.6", "8", "11"}, f.DomainUpDown2.Items.Cast(Of Object).Select(Function(o) o.ToString()))
             Assert.Equal({"Auto", "Direct Sunlight", "Fluorescent", "Incandescent", "Flash", "Cloudy"}, f.DomainUpDown4.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         End Using
-        Dim settings As String = Path.Combine(Environment.GetEnvironmentVariable("WIA_CAMERA"), "camera.txt")
+        Dim settings As String = Path.Combine(camera, "camera.txt")
         File.WriteAllLines(settings, File.ReadAllLines(settings).Where(Function(l) Not l.StartsWith("Focus Mode=")))
         Dim f2 As Form1 = Nothing
         Dim messages As List(Of String) = Answering(Sub() f2 = ShowForm1())
