@@ -60,12 +60,12 @@ Partial Public Class Form1
                     If Not ExpTimeProp.IsVector Then
                         If ExpTimeProp.SubType = WiaSubType.ListSubType Then
                             For i = 1 To ExpTimeProp.SubTypeValues.Count
-                                Dim instuple As Object
+                                Dim codes As Object
                                 ' Keys and Items are read by the same position j, so key j must
                                 ' pair with item j.
-                                instuple = dicShutterTable.Keys
-                                Dim shutterlist As Object
-                                shutterlist = dicShutterTable.Items
+                                codes = dicShutterTable.Keys
+                                Dim labels As Object
+                                labels = dicShutterTable.Items
                                 Dim ItemCount As Object
                                 ItemCount = dicShutterTable.Count
 
@@ -75,8 +75,8 @@ Partial Public Class Form1
                                 For j = 0 To ItemCount - 1
                                     ' Each matching key adds its label, so duplicate keys would
                                     ' add more than one entry.
-                                    If ExpTimeProp.SubTypeValues(i) = instuple(j) Then
-                                        DomainUpDown1.Items.Add(shutterlist(j))
+                                    If ExpTimeProp.SubTypeValues(i) = codes(j) Then
+                                        DomainUpDown1.Items.Add(labels(j))
                                         bRes = True
                                     End If
                                 Next
@@ -109,17 +109,17 @@ Partial Public Class Form1
                     If Not WhiteBalanceProp.IsVector Then
                         If WhiteBalanceProp.SubType = WiaSubType.ListSubType Then
                             For i = 1 To WhiteBalanceProp.SubTypeValues.Count
-                                Dim instuple As Object
-                                instuple = dicWBTable.Keys
-                                Dim shutterlist As Object
-                                shutterlist = dicWBTable.Items
+                                Dim codes As Object
+                                codes = dicWBTable.Keys
+                                Dim labels As Object
+                                labels = dicWBTable.Items
                                 Dim ItemCount As Object
                                 ItemCount = dicWBTable.Count
 
 
                                 For j = 0 To ItemCount - 1
-                                    If WhiteBalanceProp.SubTypeValues(i) = instuple(j) Then
-                                        DomainUpDown4.Items.Add(shutterlist(j))
+                                    If WhiteBalanceProp.SubTypeValues(i) = codes(j) Then
+                                        DomainUpDown4.Items.Add(labels(j))
                                         bRes = True
                                     End If
                                 Next
@@ -140,18 +140,18 @@ Partial Public Class Form1
             ' speed from showing.
             Try
                 bRes = False
-                Dim instuple As Object
-                instuple = dicWBTable.Keys
-                Dim shutterlist As Object
-                shutterlist = dicWBTable.Items
+                Dim codes As Object
+                codes = dicWBTable.Keys
+                Dim labels As Object
+                labels = dicWBTable.Items
                 Dim ItemCount As Object
                 ItemCount = dicWBTable.Count
 
 
                 For j = 0 To ItemCount - 1
                     ' If more than one key matches, the last matching label wins.
-                    If instuple(j) = WhiteBalance Then
-                        DomainUpDown4.Text = shutterlist(j)
+                    If codes(j) = WhiteBalance Then
+                        DomainUpDown4.Text = labels(j)
                         bRes = True
                     End If
                 Next
@@ -164,17 +164,17 @@ Partial Public Class Form1
             End Try
             Try
                 bRes = False
-                Dim instuple As Object
-                instuple = dicShutterTable.Keys
-                Dim shutterlist As Object
-                shutterlist = dicShutterTable.Items
+                Dim codes As Object
+                codes = dicShutterTable.Keys
+                Dim labels As Object
+                labels = dicShutterTable.Items
                 Dim ItemCount As Object
                 ItemCount = dicShutterTable.Count
 
 
                 For j = 0 To ItemCount - 1
-                    If instuple(j) = ExpTime Then
-                        DomainUpDown1.Text = shutterlist(j)
+                    If codes(j) = ExpTime Then
+                        DomainUpDown1.Text = labels(j)
                         bRes = True
                     End If
                 Next

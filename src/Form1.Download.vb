@@ -49,7 +49,7 @@ Partial Public Class Form1
                 'Read file with paths
                 Dim lines As String() = System.IO.File.ReadAllLines(Application.StartupPath & Chr(92) & "Config" & Chr(92) & "Set Paths.txt")
                 ' The second line is the file-name prefix and the third line is the target folder.
-                Dim cam_list As String = lines(1)
+                Dim prefix As String = lines(1)
                 Dim set_path As String = lines(2)
 
                 ' The counter is shared by all camera items and never reset, so each picture takes
@@ -84,14 +84,14 @@ Partial Public Class Form1
                                         Dim full_path As String
                                         ' For example, folder "D:\Pics", prefix "Cam" and number 2
                                         ' give "D:\Pics\Cam2.jpg".
-                                        full_path = IO.Path.Combine(set_path, cam_list & image_number.ToString & ".jpg")
+                                        full_path = IO.Path.Combine(set_path, prefix & image_number.ToString & ".jpg")
 
                                         If File.Exists(full_path) = False Then
 
                                             SavedFilePath = full_path
                                             imageFile.SaveFile(full_path)
 
-                                            lblImageName.Text = cam_list & image_number.ToString & ".jpg"
+                                            lblImageName.Text = prefix & image_number.ToString & ".jpg"
 
                                             Try
                                                 ' Image.FromFile keeps the file open while the image
@@ -123,20 +123,20 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnGrab_Enter(sender As Object, e As System.EventArgs) Handles btnGrab.MouseEnter
+    Private Sub btnGrab_MouseEnter(sender As Object, e As System.EventArgs) Handles btnGrab.MouseEnter
         ' The image is reloaded from disk on every hover.
         btnGrab.BackgroundImage = Bitmap.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_on.png"))
     End Sub
 
-    Private Sub btnGrab_Leave(sender As Object, e As System.EventArgs) Handles btnGrab.MouseLeave
+    Private Sub btnGrab_MouseLeave(sender As Object, e As System.EventArgs) Handles btnGrab.MouseLeave
         btnGrab.BackgroundImage = Bitmap.FromFile(IO.Path.Combine(Application.StartupPath, "poze", "Take_picture_off.png"))
     End Sub
 
-    Private Sub button6_Enter(sender As Object, e As System.EventArgs) Handles Button6.MouseEnter
+    Private Sub Button6_MouseEnter(sender As Object, e As System.EventArgs) Handles Button6.MouseEnter
         Button6.Cursor = Cursors.Hand
     End Sub
 
-    Private Sub button6_Leave(sender As Object, e As System.EventArgs) Handles Button6.MouseLeave
+    Private Sub Button6_MouseLeave(sender As Object, e As System.EventArgs) Handles Button6.MouseLeave
         Button6.Cursor = Cursors.Arrow
     End Sub
 

@@ -21,7 +21,7 @@ Partial Public Class Form1
     ''' a whole number. For example, 10000 is 1s, 250 is 1/40 (10000/40), and 166 is 1/60 (10000/60
     ''' = 166.67).
     ''' </summary>
-    Public Sub test()
+    Public Sub Shutter_Values()
         ' At the fastest speeds the rounding gets coarse: 1/6400 is 1.56 units, stored as 1.
         dicShutterTable.add(1, "1/6400")
         dicShutterTable.add(2, "1/4000")

@@ -46,7 +46,7 @@ Partial Public Class Form1
     Const WS_SYSMENU As Integer = &H80000
     Const WM_NCHITTEST As Integer = &H84
     Const WM_NCLBUTTONDBLCLK As Integer = &HA3
-    Dim variabila As Integer
+    Dim timeLapseRunning As Integer
     Dim tick As Integer
     Dim begin As Integer
 
@@ -70,7 +70,7 @@ Partial Public Class Form1
         Try
             dicShutterTable = CreateObject("Scripting.Dictionary")
             dicWBTable = CreateObject("Scripting.Dictionary")
-            test()
+            Shutter_Values()
             WB_Values()
         Catch ex As Exception
 
@@ -189,7 +189,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        variabila = 1
+        timeLapseRunning = 1
         'the loop will begin and the timer will be started with the value given in
         'the textbox
         Button3.Enabled = False
@@ -217,7 +217,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles elapse_sec.TextChanged
+    Private Sub elapse_sec_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles elapse_sec.TextChanged
         'enables button3 if the repeat times are biger than 1
         Try
             If Not elapse_sec.Text = Nothing Then
@@ -255,7 +255,7 @@ Partial Public Class Form1
                 tick = tick + 1
             Else
                 Timer1.Stop()
-                variabila = 0
+                timeLapseRunning = 0
                 tick = 0
                 If Not elapse_sec.TabIndex = 0 Then
                     If NumericUpDown1.Value > 1 And Convert.ToInt32(elapse_sec.Text) > 0 Then
@@ -266,7 +266,7 @@ Partial Public Class Form1
         Catch ex As Exception
             ' The series ends before the message, whose wait would let further ticks run.
             Timer1.Stop()
-            variabila = 0
+            timeLapseRunning = 0
             tick = 0
             MessageBox.Show("Problem Taking Picture. Please make sure that the camera is plugged in and is not in use by another application. " & vbCrLf & "Extra Info:" & ex.Message, "Problem Grabbing Picture", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, "Nikontrol 3k")
 
@@ -295,7 +295,7 @@ Partial Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         'stop button
         Try
-            variabila = 0
+            timeLapseRunning = 0
             Timer1.Stop()
             tick = 0
             NumericUpDown1.Value = 0
@@ -427,7 +427,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub picColorKey_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picCap.Paint
+    Private Sub picCap_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picCap.Paint
         If CheckBox1.Checked = True Then
             Try
 

@@ -65,12 +65,12 @@ Public Class Paths_config
         Try
             ' Values come from the labels and text box, not the fields, and must be written in the
             ' same order the Load handler reads them.
-            Dim sr As New System.IO.StreamWriter(Application.StartupPath & "\Config\Set Paths.txt")
-            sr.WriteLine(lblPath.Text)
-            sr.WriteLine(txtPrefix.Text)
-            sr.WriteLine(lblpath2.Text)
+            Dim sw As New System.IO.StreamWriter(Application.StartupPath & "\Config\Set Paths.txt")
+            sw.WriteLine(lblPath.Text)
+            sw.WriteLine(txtPrefix.Text)
+            sw.WriteLine(lblpath2.Text)
 
-            sr.Close()
+            sw.Close()
         Catch ex As Exception
             MsgBox("Warning! The paths could not be saved. " & ex.Message, MsgBoxStyle.Exclamation, "Nikontrol 3k")
         End Try

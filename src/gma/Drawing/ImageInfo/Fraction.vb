@@ -41,7 +41,7 @@ Public Class Fraction
         End Set
     End Property
 
-    Public Property Denumerator() As Int32
+    Public Property Denominator() As Int32
         Get
             Return den
         End Get
