@@ -47,7 +47,7 @@ Partial Public Class Form1
         If MessageBox.Show("Are you sure you want to download pictures?", "Nikontrol 3k", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             Try
                 'Read file with paths
-                Dim lines As String() = System.IO.File.ReadAllLines(Application.StartupPath & Chr(92) & "Config" & Chr(92) & "Set Paths.txt")
+                Dim lines As String() = System.IO.File.ReadAllLines(Application.StartupPath & "\Config\Set Paths.txt")
                 ' The second line is the file-name prefix and the third line is the target folder.
                 Dim prefix As String = lines(1)
                 Dim set_path As String = lines(2)
@@ -61,14 +61,13 @@ Partial Public Class Form1
 
                     ' With no device selected, this throws and the warning below is shown.
                     itemCount = SelectedDevice.Items.Count
-                    Dim TYPE_JPEG As String = "{B96B3CAE-0728-11D3-9D7B-0000F81EF32E}"
                     If itemCount > 0 Then
                         ' WIA item collections are indexed from 1, not 0.
                         For i As Integer = 1 To itemCount
                             Dim item1 As WIA.Item = SelectedDevice.Items(i)
 
                             For Each imageFormat As String In item1.Formats
-                                If imageFormat = TYPE_JPEG Then
+                                If imageFormat = WIA.FormatID.wiaFormatJPEG Then
                                     ' The picture is transferred once, before the search for a
                                     ' free file name, so skipping existing names never reads the
                                     ' camera again.

@@ -140,7 +140,7 @@ Partial Public Class Form1
                 DataGridView1.Rows(10).Cells(1).Value = pt_shutter_speed(Info.ExposureTime.ToString)
                 DataGridView1.Rows(11).Cells(0).Value = "Flash"
                 ' Bit 0 of the flash value tells whether it fired; the other bits hold its mode.
-                If (CInt(Info.FlashModes) And 1) <> 0 Then
+                If (Info.FlashModes And 1) <> 0 Then
                     DataGridView1.Rows(11).Cells(1).Value = "Flash fired"
                 Else
                     DataGridView1.Rows(11).Cells(1).Value = "Flash did not fired"
@@ -199,14 +199,12 @@ Partial Public Class Form1
     ''' </summary>
     Public Function pt_zecimale(ByVal String_val As String) As Double
         Try
-            Dim MyString As String = String_val
-            Dim IndexOf As Integer = MyString.IndexOf("/")
-            Dim sub1 As String = MyString.Substring(0, IndexOf)
-            Dim sub2 As String = MyString.Substring(IndexOf + 1, MyString.Length - (IndexOf + 1))
+            Dim slash As Integer = String_val.IndexOf("/")
+            Dim sub1 As String = String_val.Substring(0, slash)
+            Dim sub2 As String = String_val.Substring(slash + 1, String_val.Length - (slash + 1))
             ' Double division does not throw on a zero denominator: "5/0" yields Infinity and
             ' "0/0" yields NaN.
-            Dim first As Double = Convert.ToDouble(sub1) / Convert.ToDouble(sub2)
-            Return (first)
+            Return Convert.ToDouble(sub1) / Convert.ToDouble(sub2)
 
         Catch ex As Exception
         End Try
@@ -218,10 +216,9 @@ Partial Public Class Form1
     Public Function pt_shutter_speed(ByVal String_val As String) As String
         Try
             'expo speed
-            Dim MyString As String = String_val
-            Dim IndexOf As Integer = MyString.IndexOf("/")
-            Dim sub1 As String = MyString.Substring(0, IndexOf)
-            Dim sub2 As String = MyString.Substring(IndexOf + 1, MyString.Length - (IndexOf + 1))
+            Dim slash As Integer = String_val.IndexOf("/")
+            Dim sub1 As String = String_val.Substring(0, slash)
+            Dim sub2 As String = String_val.Substring(slash + 1, String_val.Length - (slash + 1))
             ' Integer division is not used, so "10/625" gives "1/62.5", not a rounded value.
             Dim first As Double = Convert.ToInt32(sub1) / 10
             Dim second As Double = Convert.ToInt32(sub2) / 10

@@ -449,20 +449,14 @@ Partial Public Class Form1
                     ' CInt rounds halves to even, so for w = 402 the lines fall at 100, 201, 302
                     ' and 402. The last one always sits at x = w.
                     Dim x As Integer = CInt(i * (w / 4))
-                    Dim y As Integer = CInt(0)
-                    Dim x1 As Integer = CInt(x)
-                    Dim y1 As Integer = CInt(h)
 
-                    g.DrawLine(pen1, x, y, x1, y1)
+                    g.DrawLine(pen1, x, 0, x, h)
                     i = i + 1
                 End While
 
                 While (c) <> 5
-                    Dim qw As Integer = CInt(0)
                     Dim qy As Integer = CInt(c * (h / 4))
-                    Dim qw1 As Integer = CInt(w)
-                    Dim qy1 As Integer = CInt(qy)
-                    g.DrawLine(pen1, qw, qy, qw1, qy1)
+                    g.DrawLine(pen1, 0, qy, w, qy)
                     c = c + 1
                 End While
                 pen1.Dispose()

@@ -5,7 +5,7 @@ Public Class Form2
 
     Private Sub Form2_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim icon As New Icon(Application.StartupPath & Chr(92) & "poze" & Chr(92) & "favicon.ico")
+            Dim icon As New Icon(Application.StartupPath & "\poze\favicon.ico")
             Me.Icon = icon
         Catch ex As Exception
         End Try
@@ -68,8 +68,7 @@ Public Class Form2
             'Send e-mail message 
             System.Web.Mail.SmtpMail.Send(mailMSG)
             ProgressBar1.Value = 100
-            Dim send_mail As String = "E-mail sent"
-            MsgBox(send_mail)
+            MsgBox("E-mail sent")
             ProgressBar1.Visible = False
             ' The sender address is kept so the next report can reuse it.
             TextBox2.Text = Nothing
@@ -78,8 +77,7 @@ Public Class Form2
 
         Catch ex As Exception
             ' Every failure shows this message with its cause.
-            Dim err_send As String = "The e-mail could not be sent: " & ex.Message
-            MsgBox(err_send)
+            MsgBox("The e-mail could not be sent: " & ex.Message)
             ProgressBar1.Visible = False
         End Try
 
