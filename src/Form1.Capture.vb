@@ -22,8 +22,8 @@ Partial Public Class Form1
             Dim files() As String = IO.File.ReadAllLines(Application.StartupPath & "\Config\Set Paths.txt")
             SavePath = files(0)
             Dim prefix As String = files(1)
-            ' Only this event ID is handled, and only while timeLapseRunning is 0. The full-screen and
-            ' portable updates further down run for every event.
+            ' Only this event ID is handled, and only while timeLapseRunning is 0. The full-screen
+            ' and portable updates further down run for every event.
             If e.eventID = "{4C8F4EF5-E14F-11D2-B326-00C04F68CE61}" And timeLapseRunning = 0 Then
 
                 If RadioButton1.Checked = True Then
